@@ -9,9 +9,9 @@ Public Class Form2
 
         System.Threading.Thread.Sleep(1000)
         VVComm.GetUIDFromServer()
+        VVComm.CheckForFBSync()
         VVComm.DownloadVoteTitles()
         VVComm.DownloadCategories()
-        VVComm.CheckForFBSync()
         ' Progress values are fixed milestones, not measured from download size.
         loadprogressbar.Value = 10
         System.Threading.Thread.Sleep(100)
