@@ -192,6 +192,7 @@ Partial Class Form3
         '
         'voteNowList
         '
+        Me.voteNowList.Anchor = CType((System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Bottom Or System.Windows.Forms.AnchorStyles.Left Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
         Me.voteNowList.AutoScroll = True
         Me.voteNowList.Location = New System.Drawing.Point(0, 32)
         Me.voteNowList.Name = "voteNowList"
@@ -209,6 +210,7 @@ Partial Class Form3
         '
         'voteSummaryList
         '
+        Me.voteSummaryList.Anchor = CType((System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Bottom Or System.Windows.Forms.AnchorStyles.Left Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
         Me.voteSummaryList.AutoScroll = True
         Me.voteSummaryList.Location = New System.Drawing.Point(0, 0)
         Me.voteSummaryList.Name = "voteSummaryList"
@@ -235,6 +237,7 @@ Partial Class Form3
         '
         'legislatorDetailList
         '
+        Me.legislatorDetailList.Anchor = CType((System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Bottom Or System.Windows.Forms.AnchorStyles.Left Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
         Me.legislatorDetailList.AutoScroll = True
         Me.legislatorDetailList.Location = New System.Drawing.Point(0, 32)
         Me.legislatorDetailList.Name = "legislatorDetailList"
@@ -252,6 +255,7 @@ Partial Class Form3
         '
         'approvalRatingsList
         '
+        Me.approvalRatingsList.Anchor = CType((System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Bottom Or System.Windows.Forms.AnchorStyles.Left Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
         Me.approvalRatingsList.AutoScroll = True
         Me.approvalRatingsList.Location = New System.Drawing.Point(0, 0)
         Me.approvalRatingsList.Name = "approvalRatingsList"
@@ -298,6 +302,7 @@ Partial Class Form3
         '
         'commentsList
         '
+        Me.commentsList.Anchor = CType((System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Bottom Or System.Windows.Forms.AnchorStyles.Left Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
         Me.commentsList.AutoScroll = True
         Me.commentsList.Location = New System.Drawing.Point(0, 32)
         Me.commentsList.Name = "commentsList"
@@ -306,6 +311,7 @@ Partial Class Form3
         '
         'commentTextBox
         '
+        Me.commentTextBox.Anchor = CType((System.Windows.Forms.AnchorStyles.Bottom Or System.Windows.Forms.AnchorStyles.Left), System.Windows.Forms.AnchorStyles)
         Me.commentTextBox.Multiline = True
         Me.commentTextBox.Location = New System.Drawing.Point(3, 445)
         Me.commentTextBox.Name = "commentTextBox"
@@ -314,6 +320,7 @@ Partial Class Form3
         '
         'postCommentButton
         '
+        Me.postCommentButton.Anchor = CType((System.Windows.Forms.AnchorStyles.Bottom Or System.Windows.Forms.AnchorStyles.Left), System.Windows.Forms.AnchorStyles)
         Me.postCommentButton.Location = New System.Drawing.Point(513, 445)
         Me.postCommentButton.Name = "postCommentButton"
         Me.postCommentButton.Size = New System.Drawing.Size(75, 23)
@@ -409,6 +416,7 @@ Partial Class Form3
         '
         'lensesList
         '
+        Me.lensesList.Anchor = CType((System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Bottom Or System.Windows.Forms.AnchorStyles.Left Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
         Me.lensesList.AutoScroll = True
         Me.lensesList.Location = New System.Drawing.Point(0, 0)
         Me.lensesList.Name = "lensesList"
