@@ -254,7 +254,7 @@ Public Class VVServer
         If p("sortby") = "newest" Then
             bills = bills.OrderByDescending(Function(b) Integer.Parse(b(1)))
         Else
-            bills = bills.OrderByDescending(Function(b) users.Where(Function(u) u.votes.ContainsKey(b(1))).Count()).ThenBy(Function(b) Integer.Parse(b(1)))
+            bills = bills.OrderByDescending(Function(b) users.Where(Function(u) u.votes.ContainsKey(b(1))).Count()).ThenByDescending(Function(b) Integer.Parse(b(1)))
         End If
         Dim shown = Page(bills.Where(Function(b) Not user.votes.ContainsKey(b(1))), p("unansweredpagenum")).Concat(Page(bills.Where(Function(b) user.votes.ContainsKey(b(1))), p("answeredpagenum")))
         Return Xml(String.Concat(shown.Select(Function(b) Rec("ISSUE", El("VOTEISSUEID", b(1)) & El("VOTETITLE", b(9)) & El("ISSUEDESCRIPTION", b(10)) & El("VOTEYEAR", b(6)) & _
