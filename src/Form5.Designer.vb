@@ -88,7 +88,7 @@ Partial Class Form5
         '
         Me.raceComboBox.DropDownStyle = System.Windows.Forms.ComboBoxStyle.DropDownList
         Me.raceComboBox.FormattingEnabled = True
-        Me.raceComboBox.Items.AddRange(New Object() {"White", "Black or African American", "American Indian and Alaska Native", "Asian", "Native Hawaiin or Pacific Islander", "Hispanic", "Other"})
+        Me.raceComboBox.Items.AddRange(New Object() {"White", "Black or African American", "American Indian and Alaska Native", "Asian", "Native Hawaiian or Pacific Islander", "Hispanic", "Other"})
         Me.raceComboBox.Location = New System.Drawing.Point(133, 178)
         Me.raceComboBox.Name = "raceComboBox"
         Me.raceComboBox.Size = New System.Drawing.Size(121, 21)
