@@ -81,6 +81,7 @@ Public Class Session
             open.Dispose()
         Next
         Server.Stop()
+        Directory.Delete(ConfigFolder, True)
     End Sub
 
     Public ReadOnly Property SettingsFile As String
