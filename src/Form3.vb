@@ -235,24 +235,24 @@ Public Class Form3
     End Sub
 
     Private Sub AddThumbs(ByVal govtrackid As String, ByVal uservote As String)
-        Dim thumbup As New ThumbButton()
-        thumbup.govtrackid = govtrackid
         If uservote = "approve" Then
-            thumbup.Image = My.Resources.thumbupcheck
+            AddThumb(govtrackid, False, My.Resources.thumbupcheck)
         Else
-            thumbup.Image = My.Resources.thumbupnocheck
+            AddThumb(govtrackid, False, My.Resources.thumbupnocheck)
         End If
-        AddButton(approvalRatingsList, thumbup, "", AddressOf ThumbButton_Click)
-
-        Dim thumbdown As New ThumbButton()
-        thumbdown.govtrackid = govtrackid
-        thumbdown.thumbdown = True
         If uservote = "disapprove" Then
-            thumbdown.Image = My.Resources.thumbdowncheck
+            AddThumb(govtrackid, True, My.Resources.thumbdowncheck)
         Else
-            thumbdown.Image = My.Resources.thumbdownnocheck
+            AddThumb(govtrackid, True, My.Resources.thumbdownnocheck)
         End If
-        AddButton(approvalRatingsList, thumbdown, "", AddressOf ThumbButton_Click)
+    End Sub
+
+    Private Sub AddThumb(ByVal govtrackid As String, ByVal thumbdown As Boolean, ByVal image As Bitmap)
+        Dim thumb As New ThumbButton()
+        thumb.govtrackid = govtrackid
+        thumb.thumbdown = thumbdown
+        thumb.Image = image
+        AddButton(approvalRatingsList, thumb, "", AddressOf ThumbButton_Click)
     End Sub
 
     Private Sub ThumbButton_Click(ByVal sender As Object, ByVal e As EventArgs)
