@@ -41,6 +41,11 @@ Public Class Form1
                     If currNode.Equals("user") = True Then
                         useremail = reader.GetAttribute("useremail")
                         password = reader.GetAttribute("password")
+                        Try
+                            password = System.Text.Encoding.UTF8.GetString(System.Security.Cryptography.ProtectedData.Unprotect(Convert.FromBase64String(password), Nothing, System.Security.Cryptography.DataProtectionScope.CurrentUser))
+                        Catch ex As Exception
+                            'a file saved before the password was protected holds it as typed
+                        End Try
                         usernickname = reader.GetAttribute("nickname")
                     End If
 

@@ -106,7 +106,7 @@ Public Class VVComm
             writer.WriteStartElement("user")
 
             writer.WriteAttributeString("useremail", Email)
-            writer.WriteAttributeString("password", Password)
+            writer.WriteAttributeString("password", Convert.ToBase64String(ProtectedData.Protect(Encoding.UTF8.GetBytes(Password), Nothing, DataProtectionScope.CurrentUser)))
 
             If Nickname Is Nothing Then
             Else

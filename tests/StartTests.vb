@@ -10,7 +10,8 @@ Public Class StartTests
     <Fact>
     Public Sub ExecutableWithSavedSettingsKeepsRunningAfterTheLoginWindowCloses()
         Session.Run(Sub(s)
-                        VVComm.StoreSettings("alice@example.com", "alice123", Nothing)
+                        'a settings file saved before the password was protected
+                        File.WriteAllText(s.SettingsFile, "<vvsettings><user useremail=""alice@example.com"" password=""alice123"" /></vvsettings>")
                         Dim info As New ProcessStartInfo("mono", """" & Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "EvvoZoWindows.exe") & """")
                         info.UseShellExecute = False
                         info.EnvironmentVariables("http_proxy") = "http://127.0.0.1:" & s.Port & "/"
@@ -34,7 +35,8 @@ Public Class StartTests
                         Dim main As Form3 = s.LogIn("alice@example.com", "alice123")
                         Assert.True(main.Visible)
                         Assert.Contains("Small Business Tax Credit", Session.Texts(main.voteNowList))
-                        Assert.Contains("alice123", File.ReadAllText(s.SettingsFile))
+                        Assert.Contains("alice@example.com", File.ReadAllText(s.SettingsFile))
+                        Assert.DoesNotContain("alice123", File.ReadAllText(s.SettingsFile))
                         Assert.Equal("ALICE-DEVICE-PIN", uniqueID)
                     End Sub)
     End Sub
