@@ -138,9 +138,9 @@ Public Class VVComm
         Dim UniqueID As String = GetDeviceUniqueID(Nothing)
 
         If password Is Nothing Then
-            UrlString = "http://vvserver.example/mobiledevicesv16/" & filetoget & "?brand=xp" & "&devicepin=" & UniqueID & "&password=" & Module1.password
+            UrlString = "http://vvserver.example/mobiledevicesv16/" & filetoget & "?brand=xp" & "&devicepin=" & UniqueID & "&password=" & URLEncode(Module1.password)
         Else
-            UrlString = "http://vvserver.example/mobiledevicesv16/" & filetoget & "?brand=xp" & "&devicepin=" & UniqueID & "&password=" & password
+            UrlString = "http://vvserver.example/mobiledevicesv16/" & filetoget & "?brand=xp" & "&devicepin=" & UniqueID & "&password=" & URLEncode(password)
         End If
 
         If sessionnumber Is Nothing Then
@@ -164,9 +164,9 @@ Public Class VVComm
         Dim UniqueID As String = GetDeviceUniqueID(Nothing)
 
         If password Is Nothing Then
-            UrlString = "http://vvserver.example/mobiledevicesv16/" & filetoget & "?brand=xp" & "&devicepin=" & UniqueID & "&password=" & Module1.password
+            UrlString = "http://vvserver.example/mobiledevicesv16/" & filetoget & "?brand=xp" & "&devicepin=" & UniqueID & "&password=" & URLEncode(Module1.password)
         Else
-            UrlString = "http://vvserver.example/mobiledevicesv16/" & filetoget & "?brand=xp" & "&devicepin=" & UniqueID & "&password=" & password
+            UrlString = "http://vvserver.example/mobiledevicesv16/" & filetoget & "?brand=xp" & "&devicepin=" & UniqueID & "&password=" & URLEncode(password)
         End If
 
         If lenscode Is Nothing Then
@@ -189,9 +189,9 @@ Public Class VVComm
         Dim UniqueID As String = GetDeviceUniqueID(Nothing)
 
         If password Is Nothing Then
-            UrlString = "http://vvserver.example/mobiledevicesv16/" & filetoget & "?brand=xp" & "&devicepin=" & UniqueID & "&password=" & Module1.password
+            UrlString = "http://vvserver.example/mobiledevicesv16/" & filetoget & "?brand=xp" & "&devicepin=" & UniqueID & "&password=" & URLEncode(Module1.password)
         Else
-            UrlString = "http://vvserver.example/mobiledevicesv16/" & filetoget & "?brand=xp" & "&devicepin=" & UniqueID & "&password=" & password
+            UrlString = "http://vvserver.example/mobiledevicesv16/" & filetoget & "?brand=xp" & "&devicepin=" & UniqueID & "&password=" & URLEncode(password)
         End If
 
         If zipcode Is Nothing Then
@@ -204,11 +204,11 @@ Public Class VVComm
         End If
         If email Is Nothing Then
         Else
-            UrlString &= "&email=" & email
+            UrlString &= "&email=" & URLEncode(email)
         End If
         If nickname Is Nothing Then
         Else
-            UrlString &= "&nickname=" & nickname
+            UrlString &= "&nickname=" & URLEncode(nickname)
         End If
 
 
@@ -221,9 +221,9 @@ Public Class VVComm
         Dim UniqueID As String = GetDeviceUniqueID(Nothing)
 
         If password Is Nothing Then
-            UrlString = "http://vvserver.example/mobiledevicesv16/" & filetoget & "?brand=xp" & "&devicepin=" & UniqueID & "&password=" & Module1.password
+            UrlString = "http://vvserver.example/mobiledevicesv16/" & filetoget & "?brand=xp" & "&devicepin=" & UniqueID & "&password=" & URLEncode(Module1.password)
         Else
-            UrlString = "http://vvserver.example/mobiledevicesv16/" & filetoget & "?brand=xp" & "&devicepin=" & UniqueID & "&password=" & password
+            UrlString = "http://vvserver.example/mobiledevicesv16/" & filetoget & "?brand=xp" & "&devicepin=" & UniqueID & "&password=" & URLEncode(password)
         End If
 
         If commentid Is Nothing Then
@@ -247,9 +247,9 @@ Public Class VVComm
         Dim UniqueID As String = GetDeviceUniqueID(Nothing)
 
         If password Is Nothing Then
-            UrlString = "https://www.vvserver.example/mobiledevicesv16/" & filetoget & "?brand=xp" & "&devicepin=" & UniqueID & "&password=" & Module1.password
+            UrlString = "https://www.vvserver.example/mobiledevicesv16/" & filetoget & "?brand=xp" & "&devicepin=" & UniqueID & "&password=" & URLEncode(Module1.password)
         Else
-            UrlString = "https://www.vvserver.example/mobiledevicesv16/" & filetoget & "?brand=xp" & "&devicepin=" & UniqueID & "&password=" & password
+            UrlString = "https://www.vvserver.example/mobiledevicesv16/" & filetoget & "?brand=xp" & "&devicepin=" & UniqueID & "&password=" & URLEncode(password)
         End If
 
         If repid Is Nothing Then
@@ -272,9 +272,9 @@ Public Class VVComm
         Dim UniqueID As String = GetDeviceUniqueID(Nothing)
 
         If password Is Nothing Then
-            UrlString = "http://vvserver.example/mobiledevicesv16/" & filetoget & "?brand=xp" & "&devicepin=" & UniqueID & "&password=" & Module1.password
+            UrlString = "http://vvserver.example/mobiledevicesv16/" & filetoget & "?brand=xp" & "&devicepin=" & UniqueID & "&password=" & URLEncode(Module1.password)
         Else
-            UrlString = "http://vvserver.example/mobiledevicesv16/" & filetoget & "?brand=xp" & "&devicepin=" & UniqueID & "&password=" & password
+            UrlString = "http://vvserver.example/mobiledevicesv16/" & filetoget & "?brand=xp" & "&devicepin=" & UniqueID & "&password=" & URLEncode(password)
         End If
 
         If voteissueid Is Nothing Then
@@ -305,9 +305,9 @@ Public Class VVComm
 
 
         If password Is Nothing Then
-            UrlString = "http://vvserver.example/mobiledevicesv16/" & filetoget & "?brand=xp" & "&devicepin=" & UniqueID & "&password=" & Module1.password
+            UrlString = "http://vvserver.example/mobiledevicesv16/" & filetoget & "?brand=xp" & "&devicepin=" & UniqueID & "&password=" & URLEncode(Module1.password)
         Else
-            UrlString = "http://vvserver.example/mobiledevicesv16/" & filetoget & "?brand=xp" & "&devicepin=" & UniqueID & "&password=" & password
+            UrlString = "http://vvserver.example/mobiledevicesv16/" & filetoget & "?brand=xp" & "&devicepin=" & UniqueID & "&password=" & URLEncode(password)
         End If
 
         UrlString &= "&lastbillindex=" & lastbillindex
@@ -321,9 +321,9 @@ Public Class VVComm
         Dim UniqueID As String = GetDeviceUniqueID(Nothing)
 
         If password Is Nothing Then
-            UrlString = "http://vvserver.example/mobiledevicesv16/" & "updateuserprofile.php" & "?brand=xp" & "&devicepin=" & UniqueID & "&password=" & password
+            UrlString = "http://vvserver.example/mobiledevicesv16/" & "updateuserprofile.php" & "?brand=xp" & "&devicepin=" & UniqueID & "&password=" & URLEncode(password)
         Else
-            UrlString = "http://vvserver.example/mobiledevicesv16/" & "updateuserprofile.php" & "?brand=xp" & "&devicepin=" & UniqueID & "&password=" & password
+            UrlString = "http://vvserver.example/mobiledevicesv16/" & "updateuserprofile.php" & "?brand=xp" & "&devicepin=" & UniqueID & "&password=" & URLEncode(password)
         End If
 
 
@@ -383,9 +383,9 @@ Public Class VVComm
         Dim UniqueID As String = GetDeviceUniqueID(Nothing)
 
         If password Is Nothing Then
-            UrlString = "http://vvserver.example/mobiledevicesv16/" & filetoget & "?brand=xp" & "&devicepin=" & UniqueID & "&password=" & Module1.password
+            UrlString = "http://vvserver.example/mobiledevicesv16/" & filetoget & "?brand=xp" & "&devicepin=" & UniqueID & "&password=" & URLEncode(Module1.password)
         Else
-            UrlString = "http://vvserver.example/mobiledevicesv16/" & filetoget & "?brand=xp" & "&devicepin=" & UniqueID & "&password=" & password
+            UrlString = "http://vvserver.example/mobiledevicesv16/" & filetoget & "?brand=xp" & "&devicepin=" & UniqueID & "&password=" & URLEncode(password)
         End If
 
         UrlString &= "&answeredpagenum=" & currentAnsweredPageNum
@@ -415,9 +415,9 @@ Public Class VVComm
         Dim UniqueID As String = GetDeviceUniqueID(email)
 
         If password Is Nothing Then
-            UrlString = "http://vvserver.example/mobiledevicesv16/" & filetoget & "?brand=xp" & "&devicepin=" & UniqueID & "&password=" & Module1.password
+            UrlString = "http://vvserver.example/mobiledevicesv16/" & filetoget & "?brand=xp" & "&devicepin=" & UniqueID & "&password=" & URLEncode(Module1.password)
         Else
-            UrlString = "http://vvserver.example/mobiledevicesv16/" & filetoget & "?brand=xp" & "&devicepin=" & UniqueID & "&password=" & password
+            UrlString = "http://vvserver.example/mobiledevicesv16/" & filetoget & "?brand=xp" & "&devicepin=" & UniqueID & "&password=" & URLEncode(password)
         End If
 
         If zipcode Is Nothing Then
@@ -430,7 +430,7 @@ Public Class VVComm
         End If
         If email Is Nothing Then
         Else
-            UrlString &= "&email=" & email
+            UrlString &= "&email=" & URLEncode(email)
         End If
 
         If voteissueid Is Nothing Then
@@ -511,12 +511,12 @@ Public Class VVComm
 
             If voteissueid Is Nothing Then
             Else
-                commentstring = "brand=xp" & "&billid=" & URLEncode(voteissueid) & "&comment=" & URLEncode(comment) & "&devicepin=" & UniqueID & "&password=" & password
+                commentstring = "brand=xp" & "&billid=" & URLEncode(voteissueid) & "&comment=" & URLEncode(comment) & "&devicepin=" & UniqueID & "&password=" & URLEncode(password)
             End If
 
             If repid Is Nothing Then
             Else
-                commentstring = "brand=xp" & "&repid=" & URLEncode(repid) & "&comment=" & URLEncode(comment) & "&devicepin=" & UniqueID & "&password=" & password
+                commentstring = "brand=xp" & "&repid=" & URLEncode(repid) & "&comment=" & URLEncode(comment) & "&devicepin=" & UniqueID & "&password=" & URLEncode(password)
             End If
 
 
@@ -587,7 +587,7 @@ Public Class VVComm
             request1.Method = "POST"
             request1.ContentType = "application/x-www-form-urlencoded"
 
-            commentstring = "govtrackids=" & URLEncode(govtrackids) & "&email=" & URLEncode(Email) & "&messagesubject=" & URLEncode(Subject) & "&messagecontent=" & URLEncode(Message) & "&brand=wm" & "&devicepin=" & UniqueID & "&password=" & password
+            commentstring = "govtrackids=" & URLEncode(govtrackids) & "&email=" & URLEncode(Email) & "&messagesubject=" & URLEncode(Subject) & "&messagecontent=" & URLEncode(Message) & "&brand=wm" & "&devicepin=" & UniqueID & "&password=" & URLEncode(password)
             ' Send data to server  
             request1.ContentLength = commentstring.Length
             Dim sendStream As New StreamWriter(request1.GetRequestStream(), System.Text.Encoding.ASCII)

@@ -62,14 +62,15 @@ Public Class StartTests
                         Dim start As Form1 = Forms.Form1
                         start.Show()
                         start.createLoginButton.PerformClick()
-                        start.textEmail.Text = "carol@example.com"
-                        start.textPassword.Text = "carol1"
+                        start.textEmail.Text = "carol+news@example.com"
+                        start.textPassword.Text = "c&rol 1+#"
                         start.textZipcode.Text = "73301"
                         start.comboState.SelectedItem = "TX"
                         start.btnSubmit.PerformClick()
                         Assert.True(Forms.Form3.Visible)
-                        Assert.Equal("TX", s.User("carol@example.com").state)
-                        Assert.Equal(s.User("carol@example.com").devicepin, uniqueID)
+                        Assert.Equal("TX", s.User("carol+news@example.com").state)
+                        Assert.Equal("c&rol 1+#", s.User("carol+news@example.com").password)
+                        Assert.Equal(s.User("carol+news@example.com").devicepin, uniqueID)
                         Assert.Equal({"Sen. Paul Reyes", "Sen. Ruth Dale", "Rep. Sam Keller"}, myLegislators.Cast(Of Legislator)().Select(Function(l) l.title & " " & l.senatorname))
                     End Sub)
     End Sub
