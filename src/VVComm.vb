@@ -476,7 +476,7 @@ Public Class VVComm
                     Mid(encoded, pos, 1) = "+"
                 Case Else
                     encoded = Left(encoded, pos - 1) & _
-                    "%" & Hex(ch) & _
+                    "%" & Hex(ch).PadLeft(2, "0"c) & _
                     Mid(encoded, pos + 1)
             End Select
         Next pos
