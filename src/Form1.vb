@@ -31,8 +31,9 @@ Public Class Form1
 
         'determine if user setting file exists
         If vvfile.Exists Then
+            Dim reader As XmlTextReader = Nothing
             Try
-                Dim reader As New XmlTextReader(mydocumentpath)
+                reader = New XmlTextReader(mydocumentpath)
                 'parse through Xml file
                 While reader.Read
                     reader.MoveToContent()
@@ -50,9 +51,10 @@ Public Class Form1
                     End If
 
                 End While
-                reader.Close()
             Catch ex As Exception
                 'Nothing happens autologin failed
+            Finally
+                If Not (reader Is Nothing) Then reader.Close()
             End Try
             Form3.Show()
             Me.Close()

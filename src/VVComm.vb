@@ -2017,8 +2017,9 @@ Public Class VVComm
         If fi.Exists Then
             myVoteTitles = New ArrayList()
             'load in config file first
+            Dim reader1 As XmlTextReader = Nothing
             Try
-                Dim reader1 As XmlTextReader = New XmlTextReader(configpath)
+                reader1 = New XmlTextReader(configpath)
                 reader1.DtdProcessing = DtdProcessing.Ignore
                 While reader1.Read()
                     reader1.MoveToContent()
@@ -2039,10 +2040,10 @@ Public Class VVComm
 
                 End While
 
-                reader1.Close()
-
             Catch exp As Exception
                 'if we can't open the file or it errors for some reason
+            Finally
+                If Not (reader1 Is Nothing) Then reader1.Close()
             End Try
 
         Else
