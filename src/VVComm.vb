@@ -2315,10 +2315,15 @@ Public Class VVComm
             If response.StatusCode = HttpStatusCode.OK And response.ContentLength > 0 Then
                 filelength = response.ContentLength
                 receiveStream = response.GetResponseStream()
-                bitmap1 = New Bitmap(receiveStream)
+                'the bitmap reads its stream for as long as it is drawn, so it gets a copy in memory
+                Dim imageStream As New MemoryStream()
+                receiveStream.CopyTo(imageStream)
+                receiveStream.Close()
+                response.Close()
+                bitmap1 = New Bitmap(imageStream)
                 thispicture.Image = bitmap1
                 myPresident.repImage = thispicture
-                receiveStream.Close()
+            Else
                 response.Close()
             End If
 
@@ -2353,10 +2358,15 @@ Public Class VVComm
                 If response.StatusCode = HttpStatusCode.OK And response.ContentLength > 0 Then
                     filelength = response.ContentLength
                     receiveStream = response.GetResponseStream()
-                    bitmap1 = New Bitmap(receiveStream)
+                    'the bitmap reads its stream for as long as it is drawn, so it gets a copy in memory
+                    Dim imageStream As New MemoryStream()
+                    receiveStream.CopyTo(imageStream)
+                    receiveStream.Close()
+                    response.Close()
+                    bitmap1 = New Bitmap(imageStream)
                     thispicture.Image = bitmap1
                     curLegislator.repImage = thispicture
-                    receiveStream.Close()
+                Else
                     response.Close()
                 End If
 
