@@ -1,6 +1,6 @@
 Imports EvvoZo_Windows
 
-'Jobs 15, 16 and 17: read, page, post and flag the comments on a bill or a legislator.
+'Read, page, post and flag the comments on a bill or a legislator.
 Public Class CommentTests
 
     Private Shared Function OpenBillComments(ByVal s As Session, ByVal email As String, ByVal password As String) As Form3

@@ -2,7 +2,7 @@ Imports System.Drawing
 Imports EvvoZo_Windows
 Imports EvvoZo_Windows.My.Resources
 
-'Jobs 12, 13, 14 and 18: vote summary, a legislator's record, approval ratings, writing to legislators.
+'The vote summary, a legislator's record, approval ratings, writing to legislators.
 Public Class LegislatorTests
 
     Private Shared Sub Vote(ByVal main As Form3, ByVal voteissueid As String, ByVal answer As String)

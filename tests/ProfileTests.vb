@@ -2,7 +2,7 @@ Imports System.IO
 Imports EvvoZo_Windows
 Imports EvvoZo_Windows.My.MyProject
 
-'Jobs 19, 20 and 21: lenses, settings and the profile.
+'Lenses, settings and the profile.
 Public Class ProfileTests
 
     <Fact>

@@ -3,7 +3,7 @@ Imports System.Threading
 Imports EvvoZo_Windows
 Imports EvvoZo_Windows.My.MyProject
 
-'Jobs 1 to 6: start, log in, create an account, log in again from the settings file,
+'Start, log in, create an account, log in again from the settings file,
 'verification text, and the loading screen.
 Public Class StartTests
 

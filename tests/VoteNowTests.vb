@@ -1,7 +1,7 @@
 Imports EvvoZo_Windows
 Imports EvvoZo_Windows.My.MyProject
 
-'Jobs 7 to 11: list, filter and page the bills, vote, state tallies, links, custom issues.
+'List, filter and page the bills, vote, state tallies, links, custom issues.
 Public Class VoteNowTests
 
     Private Shared Function Titles(ByVal main As Form3) As String()
