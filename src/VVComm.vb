@@ -2300,7 +2300,6 @@ Public Class VVComm
             Dim request As WebRequest
             Dim receiveStream As Stream
             Dim bitmap1 As Bitmap
-            Dim filelength As Long
 
             imagepath = "photos/" & Module1.myPresident.govtrackid & "-50px.jpeg"
 
@@ -2313,7 +2312,6 @@ Public Class VVComm
             response = request.GetResponse()
 
             If response.StatusCode = HttpStatusCode.OK And response.ContentLength > 0 Then
-                filelength = response.ContentLength
                 receiveStream = response.GetResponseStream()
                 'the bitmap reads its stream for as long as it is drawn, so it gets a copy in memory
                 Dim imageStream As New MemoryStream()
@@ -2343,7 +2341,6 @@ Public Class VVComm
                 Dim request As WebRequest
                 Dim receiveStream As Stream
                 Dim bitmap1 As Bitmap
-                Dim filelength As Long
                 Dim curLegislator As Legislator = Module1.myLegislators.Item(I)
                 imagepath = "photos/" & curLegislator.govtrackid & "-50px.jpeg"
 
@@ -2356,7 +2353,6 @@ Public Class VVComm
                 response = request.GetResponse()
 
                 If response.StatusCode = HttpStatusCode.OK And response.ContentLength > 0 Then
-                    filelength = response.ContentLength
                     receiveStream = response.GetResponseStream()
                     'the bitmap reads its stream for as long as it is drawn, so it gets a copy in memory
                     Dim imageStream As New MemoryStream()
