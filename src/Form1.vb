@@ -8,10 +8,10 @@ Public Class Form1
 
     Private Sub btnSubmit_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnSubmit.Click
         'Get the items from the textfields
-        Dim email As String = Me.textEmail.Text.ToString
-        Dim password As String = Me.textPassword.Text.ToString
-        Dim zipcode As String = Me.textZipcode.Text.ToString
-        Dim state As String = Me.comboState.Text.ToString
+        Dim email As String = Me.textEmail.Text
+        Dim password As String = Me.textPassword.Text
+        Dim zipcode As String = Me.textZipcode.Text
+        Dim state As String = Me.comboState.Text
 
         'Perform first check in creating a user account (checks to see textfields have items)
         If email.Length = 0 Or password.Length = 0 Or zipcode.Length = 0 Or state.Length = 0 Then
@@ -118,7 +118,7 @@ Public Class Form1
             'Add items to the combobox in the application for State
             'Items need to be CAPS (currently)
             For Each state In myarray
-                comboState.Items.Add(state.ToString)
+                comboState.Items.Add(state)
             Next
 
             'Start Panel to switch for login
@@ -137,7 +137,7 @@ Public Class Form1
     End Sub
 
     Private Sub GetVerificationButton_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles GetVerificationButton.Click
-        Dim cellnumber As String = Me.CellNumTextBox.Text.ToString
+        Dim cellnumber As String = Me.CellNumTextBox.Text
         'Call a thread to talk with the server
         VVComm.GetVerifyTxtMessage(cellnumber)
     End Sub
@@ -145,8 +145,8 @@ Public Class Form1
     Private Sub loginAlreadyVerfiedButton_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles loginAlreadyVerfiedButton.Click
         'Do a basic check first
         Dim uid As Integer = 0
-        useremail = Me.emailVerfiedTextbox.Text.ToString
-        password = Me.passwordVerfiedTextbox.Text.ToString
+        useremail = Me.emailVerfiedTextbox.Text
+        password = Me.passwordVerfiedTextbox.Text
 
         If Me.emailVerfiedTextbox.Text.Length = 0 Or Me.passwordVerfiedTextbox.Text.Length = 0 Then
             MessageBox.Show("Error you must enter an email and password.")

@@ -6,7 +6,7 @@ Public Class Form4
             MessageBox.Show("Please make sure all fields are filled out.")
         Else
             Dim result As Integer = 0
-            result = VVComm.AddCustomIssue(sessionComboBox.SelectedItem.ToString, billOriginationComboBox.SelectedItem.ToString, billNumberTextBox.Text.ToString)
+            result = VVComm.AddCustomIssue(sessionComboBox.SelectedItem.ToString, billOriginationComboBox.SelectedItem.ToString, billNumberTextBox.Text)
             ' Any result but 1 leaves the list as is, with no message.
             If result = 1 Then
                 ' Download first; redrawing before it would show the old vote data.
