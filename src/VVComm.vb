@@ -1250,8 +1250,8 @@ Public Class VVComm
         Dim inSkippedVotes As Boolean = False
         Dim inSenatorId As Boolean = False
         Dim inPercentAgree As Boolean = False
-        Dim inAgreeDissues As Boolean = False
-        Dim inDisagreeDissues As Boolean = False
+        Dim inAgreedIssues As Boolean = False
+        Dim inDisagreedIssues As Boolean = False
         Dim inTwitterId As Boolean = False
         Dim inDonateAllowed As Boolean = False
 
@@ -1296,9 +1296,9 @@ Public Class VVComm
                         ElseIf String.Compare(reader.Name, "PERCENTAGREE", True) = 0 Then
                             inPercentAgree = True
                         ElseIf String.Compare(reader.Name, "AGREEDISSUES", True) = 0 Then
-                            inAgreeDissues = True
+                            inAgreedIssues = True
                         ElseIf String.Compare(reader.Name, "DISAGREEDISSUES", True) = 0 Then
-                            inDisagreeDissues = True
+                            inDisagreedIssues = True
                         ElseIf String.Compare(reader.Name, "TWITTERID", True) = 0 Then
                             inTwitterId = True
                         ElseIf String.Compare(reader.Name, "DONATEALLOWED", True) = 0 Then
@@ -1324,9 +1324,9 @@ Public Class VVComm
                             thisSenator.skippedvotes = reader.Value
                         ElseIf inPercentAgree Then
                             thisSenator.percentagree = reader.Value
-                        ElseIf inAgreeDissues Then
+                        ElseIf inAgreedIssues Then
                             thisSenator.agreedissues = reader.Value
-                        ElseIf inDisagreeDissues Then
+                        ElseIf inDisagreedIssues Then
                             thisSenator.disagreedissues = reader.Value
                         ElseIf inTwitterId Then
                             thisSenator.twitterid = reader.Value
@@ -1356,9 +1356,9 @@ Public Class VVComm
                         ElseIf String.Compare(reader.Name, "PERCENTAGREE", True) = 0 Then
                             inPercentAgree = False
                         ElseIf String.Compare(reader.Name, "AGREEDISSUES", True) = 0 Then
-                            inAgreeDissues = False
+                            inAgreedIssues = False
                         ElseIf String.Compare(reader.Name, "DISAGREEDISSUES", True) = 0 Then
-                            inDisagreeDissues = False
+                            inDisagreedIssues = False
                         ElseIf String.Compare(reader.Name, "TWITTERID", True) = 0 Then
                             inTwitterId = False
                         ElseIf String.Compare(reader.Name, "DONATEALLOWED", True) = 0 Then
@@ -1564,7 +1564,7 @@ Public Class VVComm
         Dim tmplensinfo As String
         Dim inLensOwnerId As Boolean = False
         Dim inLensDonateAllowed As Boolean = False
-        Dim inLensOwnerDesription As Boolean = False
+        Dim inLensOwnerDescription As Boolean = False
         Dim inLensOwnerName As Boolean = False
         Dim inLensOwnerWebsite As Boolean = False
         Dim inLensCode As Boolean = False
@@ -1600,7 +1600,7 @@ Public Class VVComm
                         ElseIf String.Compare(reader.Name, "LENSDONATEALLOWED", True) = 0 Then
                             inLensDonateAllowed = True
                         ElseIf String.Compare(reader.Name, "LENSOWNERDESCRIPTION", True) = 0 Then
-                            inLensOwnerDesription = True
+                            inLensOwnerDescription = True
                         ElseIf String.Compare(reader.Name, "LENSOWNERWEBSITE", True) = 0 Then
                             inLensOwnerWebsite = True
                         ElseIf String.Compare(reader.Name, "LENSCODE", True) = 0 Then
@@ -1618,7 +1618,7 @@ Public Class VVComm
                             thislens.lensownername = reader.Value
                         ElseIf inLensDonateAllowed Then
                             thislens.lensdonateallowed = reader.Value
-                        ElseIf inLensOwnerDesription Then
+                        ElseIf inLensOwnerDescription Then
                             thislens.lensownerdescription = reader.Value
                         ElseIf inLensOwnerWebsite Then
                             thislens.lensownerwebsite = reader.Value
@@ -1640,7 +1640,7 @@ Public Class VVComm
                         ElseIf String.Compare(reader.Name, "LENSDONATEALLOWED", True) = 0 Then
                             inLensDonateAllowed = False
                         ElseIf String.Compare(reader.Name, "LENSOWNERDESCRIPTION", True) = 0 Then
-                            inLensOwnerDesription = False
+                            inLensOwnerDescription = False
                         ElseIf String.Compare(reader.Name, "LENSOWNERWEBSITE", True) = 0 Then
                             inLensOwnerWebsite = False
                         ElseIf String.Compare(reader.Name, "LENSCODE", True) = 0 Then
