@@ -1159,7 +1159,7 @@ Public Class VVComm
     End Function
 
     Public Shared Function DownloadPresidentInfo()
-        Dim tmpcontactinfo As String
+        Dim tmpdataURL As String
 
 
         Dim inPresidentApproval As Boolean = False
@@ -1168,7 +1168,7 @@ Public Class VVComm
         Dim inTwitterId As Boolean = False
         Dim inUserVote As Boolean = False
 
-        tmpcontactinfo = GetUrlString("downloadpresidentinfo.php", Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing)
+        tmpdataURL = GetUrlString("downloadpresidentinfo.php", Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing)
         myPresident = New President()
 
         ' If the member information XML file name contains a valid path
@@ -1176,7 +1176,7 @@ Public Class VVComm
         Dim reader As XmlTextReader = Nothing
         Try
             ' Supply the constructor with the contents file name.
-            reader = New XmlTextReader(tmpcontactinfo)
+            reader = New XmlTextReader(tmpdataURL)
             reader.WhitespaceHandling = WhitespaceHandling.None
             reader.DtdProcessing = DtdProcessing.Ignore
 
@@ -1237,7 +1237,7 @@ Public Class VVComm
     End Function
 
     Public Shared Function DownloadRepInfo()
-        Dim tmpcontactinfo As String
+        Dim tmpdataURL As String
         Dim thisSenator As Legislator
 
 
@@ -1256,7 +1256,7 @@ Public Class VVComm
         Dim inDonateAllowed As Boolean = False
 
 
-        tmpcontactinfo = GetUrlString("downloadrepinfo.php", Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing)
+        tmpdataURL = GetUrlString("downloadrepinfo.php", Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing)
         thisSenator = New Legislator()
         myLegislators = New ArrayList()
 
@@ -1265,7 +1265,7 @@ Public Class VVComm
         Dim reader As XmlTextReader = Nothing
         Try
             ' Supply the constructor with the contents file name.
-            reader = New XmlTextReader(tmpcontactinfo)
+            reader = New XmlTextReader(tmpdataURL)
             reader.WhitespaceHandling = WhitespaceHandling.None
             reader.DtdProcessing = DtdProcessing.Ignore
 
@@ -1378,21 +1378,21 @@ Public Class VVComm
 
     Public Shared Function DownloadStateVoteTally(ByVal voteissueid As String)
 
-        Dim tmpcontactinfo As String
+        Dim tmpdataURL As String
         Dim inState As Boolean = False
         Dim inYesVotes As Boolean = False
         Dim inNoVotes As Boolean = False
         Dim thistally As StateTally
         Dim reader As XmlTextReader
 
-        tmpcontactinfo = GetUrlString("downloadstatevotetallies.php", Nothing, Nothing, Nothing, Nothing, voteissueid, Nothing, Nothing, Nothing)
+        tmpdataURL = GetUrlString("downloadstatevotetallies.php", Nothing, Nothing, Nothing, Nothing, voteissueid, Nothing, Nothing, Nothing)
         thistally = New StateTally()
         myTallies = New ArrayList()
 
         reader = Nothing
         Try
             ' Supply the constructor with the contents file name.
-            reader = New XmlTextReader(tmpcontactinfo)
+            reader = New XmlTextReader(tmpdataURL)
             reader.WhitespaceHandling = WhitespaceHandling.None
             reader.DtdProcessing = DtdProcessing.Ignore
 
@@ -1561,7 +1561,7 @@ Public Class VVComm
     End Function
 
     Public Shared Function DownloadLensInfo()
-        Dim tmplensinfo As String
+        Dim tmpdataURL As String
         Dim inLensOwnerId As Boolean = False
         Dim inLensDonateAllowed As Boolean = False
         Dim inLensOwnerDescription As Boolean = False
@@ -1572,7 +1572,7 @@ Public Class VVComm
         Dim inLensFeatured As Boolean = False
         Dim thislens As LensInfo
 
-        tmplensinfo = GetUrlString("downloadlensinfo.php", Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing)
+        tmpdataURL = GetUrlString("downloadlensinfo.php", Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing)
         thislens = New LensInfo()
         myLenses = New ArrayList()
 
@@ -1581,7 +1581,7 @@ Public Class VVComm
         Dim reader As XmlTextReader = Nothing
         Try
             ' Supply the constructor with the contents file name.
-            reader = New XmlTextReader(tmplensinfo)
+            reader = New XmlTextReader(tmpdataURL)
             reader.WhitespaceHandling = WhitespaceHandling.None
             reader.DtdProcessing = DtdProcessing.Ignore
 
@@ -1947,11 +1947,11 @@ Public Class VVComm
     End Function
 
     Public Shared Function DownloadCategories()
-        Dim thissearch As String
+        Dim tmpdataURL As String
         Dim inCategory As Boolean = False
         Dim thiscategory As VoteCategories
 
-        thissearch = GetDownloadVoteTitleUrlString("downloadvotecategories.php", Nothing, 0)
+        tmpdataURL = GetDownloadVoteTitleUrlString("downloadvotecategories.php", Nothing, 0)
         thiscategory = New VoteCategories()
 
         If myCategories Is Nothing Then
@@ -1963,7 +1963,7 @@ Public Class VVComm
         Dim reader As XmlTextReader = Nothing
         Try
             ' Supply the constructor with the contents file name.
-            reader = New XmlTextReader(thissearch)
+            reader = New XmlTextReader(tmpdataURL)
             reader.WhitespaceHandling = WhitespaceHandling.None
             reader.DtdProcessing = DtdProcessing.Ignore
 
@@ -2001,7 +2001,7 @@ Public Class VVComm
     End Function
 
     Public Shared Function DownloadVoteTitles()
-        Dim thissearch As String
+        Dim tmpdataURL As String
         Dim inVoteId As Boolean = False
         Dim inVoteTitle As Boolean = False
         Dim thisissue As VoteTitles
@@ -2052,7 +2052,7 @@ Public Class VVComm
 
 
 
-        thissearch = GetDownloadVoteTitleUrlString("downloadvotetitles.php", Nothing, largestid)
+        tmpdataURL = GetDownloadVoteTitleUrlString("downloadvotetitles.php", Nothing, largestid)
         thisissue = New VoteTitles()
 
         If myVoteTitles Is Nothing Then
@@ -2064,7 +2064,7 @@ Public Class VVComm
         Dim reader As XmlTextReader = Nothing
         Try
             ' Supply the constructor with the contents file name.
-            reader = New XmlTextReader(thissearch)
+            reader = New XmlTextReader(tmpdataURL)
             reader.WhitespaceHandling = WhitespaceHandling.None
             reader.DtdProcessing = DtdProcessing.Ignore
 
