@@ -31,7 +31,7 @@ Partial Class Form5
         Me.raceComboBox = New System.Windows.Forms.ComboBox
         Me.educationComboBox = New System.Windows.Forms.ComboBox
         Me.votedLastComboBox = New System.Windows.Forms.ComboBox
-        Me.Button1 = New System.Windows.Forms.Button
+        Me.submitButton = New System.Windows.Forms.Button
         Me.Label2 = New System.Windows.Forms.Label
         Me.Label3 = New System.Windows.Forms.Label
         Me.Label4 = New System.Windows.Forms.Label
@@ -114,14 +114,14 @@ Partial Class Form5
         Me.votedLastComboBox.Size = New System.Drawing.Size(121, 21)
         Me.votedLastComboBox.TabIndex = 7
         '
-        'Button1
+        'submitButton
         '
-        Me.Button1.Location = New System.Drawing.Point(92, 273)
-        Me.Button1.Name = "Button1"
-        Me.Button1.Size = New System.Drawing.Size(101, 23)
-        Me.Button1.TabIndex = 8
-        Me.Button1.Text = "Submit"
-        Me.Button1.UseVisualStyleBackColor = True
+        Me.submitButton.Location = New System.Drawing.Point(92, 273)
+        Me.submitButton.Name = "submitButton"
+        Me.submitButton.Size = New System.Drawing.Size(101, 23)
+        Me.submitButton.TabIndex = 8
+        Me.submitButton.Text = "Submit"
+        Me.submitButton.UseVisualStyleBackColor = True
         '
         'Label2
         '
@@ -198,7 +198,7 @@ Partial Class Form5
         Me.Controls.Add(Me.Label4)
         Me.Controls.Add(Me.Label3)
         Me.Controls.Add(Me.Label2)
-        Me.Controls.Add(Me.Button1)
+        Me.Controls.Add(Me.submitButton)
         Me.Controls.Add(Me.votedLastComboBox)
         Me.Controls.Add(Me.educationComboBox)
         Me.Controls.Add(Me.raceComboBox)
@@ -225,7 +225,7 @@ Partial Class Form5
     Friend WithEvents raceComboBox As System.Windows.Forms.ComboBox
     Friend WithEvents educationComboBox As System.Windows.Forms.ComboBox
     Friend WithEvents votedLastComboBox As System.Windows.Forms.ComboBox
-    Friend WithEvents Button1 As System.Windows.Forms.Button
+    Friend WithEvents submitButton As System.Windows.Forms.Button
     Friend WithEvents Label2 As System.Windows.Forms.Label
     Friend WithEvents Label3 As System.Windows.Forms.Label
     Friend WithEvents Label4 As System.Windows.Forms.Label

@@ -53,7 +53,7 @@ Public Class ProfileTests
                         profile.raceComboBox.SelectedItem = "Native Hawaiian or Pacific Islander"
                         profile.educationComboBox.SelectedItem = "Masters Degree"
                         profile.votedLastComboBox.SelectedItem = "Yes"
-                        profile.Button1.PerformClick()
+                        profile.submitButton.PerformClick()
                         Dim sent = s.User("alice@example.com").profile
                         Assert.Equal({"gp", "hawaiin", "md", "Female", "Yes", "Alice Smith", "1980"},
                                      {sent("politicalparty"), sent("race"), sent("education"), sent("sex"), sent("votedlast"), sent("name"), sent("birthyear")})
@@ -71,7 +71,7 @@ Public Class ProfileTests
                         profile.nameTextBox.Text = "Alice Smith"
                         profile.birthYearTextBox.Text = "1980"
                         profile.genderComboBox.SelectedItem = "Female"
-                        profile.Button1.PerformClick()
+                        profile.submitButton.PerformClick()
                         Assert.Null(s.User("alice@example.com").profile)
                         Assert.Equal({"Error, all fields are required. Please fill out each field and press submit. Thank you!"}, s.Messages)
                         Assert.True(profile.Visible)
